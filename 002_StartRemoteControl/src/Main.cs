@@ -61,13 +61,13 @@ namespace StartRemoteControl
                     checked { index++; }
                 }
                 RegistryKey localMachine = Registry.LocalMachine;
-                RegistryKey subKey = localMachine.OpenSubKey(@"\SOFTWARE\CERDISP");
+                RegistryKey subKey = localMachine.OpenSubKey(@"SOFTWARE\CERDISP");
                 // On a first run the key does not exist, so it is created and then reopened to get
                 // a handle.
                 if (subKey == null)
                 {
-                    localMachine.CreateSubKey(@"\SOFTWARE\CERDISP");
-                    subKey = localMachine.OpenSubKey(@"\SOFTWARE\CERDISP");
+                    localMachine.CreateSubKey(@"SOFTWARE\CERDISP");
+                    subKey = localMachine.OpenSubKey(@"SOFTWARE\CERDISP");
                 }
                 if (subKey == null)
                 {
@@ -77,7 +77,7 @@ namespace StartRemoteControl
                 {
                     Registry.SetValue(subKey.ToString(), "HostName", sHostName, RegistryValueKind.String);
                 }
-                string[] textArray1 = new string[] { Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase).ToString(), @"\".Replace(@"\\", @"\") };
+                string[] textArray1 = new string[] { Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location).ToString(), @"\".Replace(@"\\", @"\") };
                 // The client executable is expected in the same folder as this tool.
                 string fileName = string.Concat(textArray1) + "RemoteDisplay-WM.exe";
                 if (!System.IO.File.Exists(fileName))
