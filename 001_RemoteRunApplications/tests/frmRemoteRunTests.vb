@@ -116,6 +116,7 @@ Public Class frmRemoteRunTests
         ' The test host's base directory lacks the separator at its end that the program's has, so
         ' the StartRemoteControl folder beside the program is named here.
         m_form.txtLocalDirectory.Text = Path.Combine(Path.GetDirectoryName(GetType(frmRemoteRun).Assembly.Location), "StartRemoteControl")
+        Assert.True(File.Exists(Path.Combine(m_form.txtLocalDirectory.Text, "StartRemoteControl.exe")))
         Assert.True(WaitFor(AddressOf Connected))
         m_form.btnRunProcess.PerformClick()
         Assert.Equal("Error, file does not exist on device: \Temp\StartRemoteControl.exe", m_form.lblInstallStatus.Text)
