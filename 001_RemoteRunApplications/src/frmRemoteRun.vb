@@ -149,8 +149,8 @@ Public Class frmRemoteRun
         If myrapi.DevicePresent = True AndAlso myrapi.Connected = True Then
             ' The percent comes from the field set before the copy started. For example, 1,000 of
             ' 3,000 bytes gives 33.33, which is stored as 33. That fits the progress bar's default
-            ' range of 0 to 100.
-            Dim percentdone As Integer = Math.Round(m_lCurrentFileSize / m_lTotalFileSize * 100)
+            ' range of 0 to 100. An empty file is done when its one call comes.
+            Dim percentdone As Integer = If(m_lTotalFileSize = 0, 100, Math.Round(m_lCurrentFileSize / m_lTotalFileSize * 100))
             ProgressBar1.Value = percentdone
             ' The parameter has the same name as the field and hides it, so this handler reads the
             ' byte count passed in and never updates the field.
@@ -324,7 +324,7 @@ Public Class frmRemoteRun
 
             Dim dirbeg As DirectoryInfo = New DirectoryInfo(sLocalDirectory)
             For Each fileinfo As FileInfo In dirbeg.GetFiles
-                If Not CopyLocalFileToRemoteDeviceWithProgress(fileinfo.FullName, sRemoteDirectory & "\" & fileinfo.Name, chkOverwrite.Checked, serr) Then
+                If Not CopyLocalFileToRemoteDeviceWithProgress(fileinfo.FullName, sRemoteDirectory.TrimEnd("\"c) & "\" & fileinfo.Name, chkOverwrite.Checked, serr) Then
                     serr = "Error: " & serr
                     Return False
                 End If
@@ -335,7 +335,7 @@ Public Class frmRemoteRun
                     ' The subfolder's error is collected separately and then wrapped, so the
                     ' message names the subdirectory step.
                     Dim serr2 As String = ""
-                    If Not CopyLocalDirectoryToRemoteDevice(direc.FullName, sRemoteDirectory & "\" & direc.Name, bOverwrite, bSubdirectoryCopy, serr2) Then
+                    If Not CopyLocalDirectoryToRemoteDevice(direc.FullName, sRemoteDirectory.TrimEnd("\"c) & "\" & direc.Name, bOverwrite, bSubdirectoryCopy, serr2) Then
                         serr = "Error with subdirectory copy:" & serr2
                         Return False
                     End If

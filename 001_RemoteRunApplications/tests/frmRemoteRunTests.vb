@@ -93,6 +93,7 @@ Public Class frmRemoteRunTests
         Directory.CreateDirectory(Path.Combine(sLocal, "sub"))
         File.WriteAllBytes(Path.Combine(sLocal, "big.bin"), New Byte(599999) {})
         File.WriteAllText(Path.Combine(sLocal, "sub", "b.txt"), "b")
+        File.WriteAllBytes(Path.Combine(sLocal, "empty.txt"), New Byte() {})
         Dim statuses As New List(Of String)
         AddHandler m_form.lblInstallStatus.TextChanged, Sub() statuses.Add(m_form.lblInstallStatus.Text)
         m_form.txtLocalFile.Text = Path.Combine(sLocal, "big.bin")
@@ -105,6 +106,7 @@ Public Class frmRemoteRunTests
 
         Assert.Equal(600000, New FileInfo(Path.Combine(m_sDevice, "Files", "big.bin")).Length)
         Assert.Equal("b", File.ReadAllText(Path.Combine(m_sDevice, "Files", "sub", "b.txt")))
+        Assert.Equal(0, New FileInfo(Path.Combine(m_sDevice, "Files", "empty.txt")).Length)
         Assert.Contains(statuses, Function(status) status.StartsWith("44% File Copied [\Files\big.bin]."))
         Assert.Equal(100, m_form.ProgressBar1.Value)
         Assert.Equal("Success", m_form.lblInstallStatus.Text)

@@ -125,9 +125,12 @@ namespace OpenNETCF.Desktop.Communication
                 {
                     target.Write(buffer, 0, read);
                     copied += read;
-                    RAPICopyFileProgress?.Invoke(copied);
+                    if (copied < source.Length) RAPICopyFileProgress?.Invoke(copied);
                 }
             }
+            // Progress comes after each chunk and, as the copy ends, once with the whole length,
+            // an empty file's included.
+            RAPICopyFileProgress?.Invoke(copied);
         }
 
         public void CreateDeviceDirectory(string path)
