@@ -69,7 +69,6 @@ Public Class frmRemoteRun
             Dim pwr As SYSTEM_POWER_STATUS_EX
             myrapi.GetDeviceStoreInformation(ds)
             myrapi.GetDeviceSystemPowerStatus(pwr)
-            msg = ""
             msg = msg & "Free Space: " & ds.dwFreeSize & vbCrLf
             msg = msg & "Total Space: " & ds.dwStoreSize & vbCrLf
             msg = msg & "Screen: " & iscreenx & "w x " & iscreeny & "h" & vbCrLf
@@ -90,7 +89,7 @@ Public Class frmRemoteRun
         UpdateRemoteDeviceStatus()
     End Sub
 
-    Private Sub frmRemoteInstall_Load(ByVal sender As System.Object,
+    Private Sub frmRemoteRun_Load(ByVal sender As System.Object,
                                       ByVal e As System.EventArgs) Handles MyBase.Load
         txtLocalDirectory.Text = AppDomain.CurrentDomain.BaseDirectory & "StartRemoteControl\"
         txtRemoteDirectory.Text = "\Temp\"
@@ -141,7 +140,7 @@ Public Class frmRemoteRun
         CopyLocalFileToRemoteDeviceWithProgress = bSuccess
     End Function
 
-    Private Sub UpdateRAPIFileTransferStatus(ByVal m_lCurrentFileSize As Long)
+    Private Sub UpdateRAPIFileTransferStatus(ByVal lCurrentFileSize As Long)
         'This method will be called with the status on how many bytes have been copied during the transfer
         'this is called when the file is completed with the file length as the current bytes copied
         'it is also called frequently when the file is still transferring
@@ -150,11 +149,9 @@ Public Class frmRemoteRun
             ' The percent comes from the field set before the copy started. For example, 1,000 of
             ' 3,000 bytes gives 33.33, which is stored as 33. That fits the progress bar's default
             ' range of 0 to 100. An empty file is done when its one call comes.
-            Dim percentdone As Integer = If(m_lTotalFileSize = 0, 100, Math.Round(m_lCurrentFileSize / m_lTotalFileSize * 100))
+            Dim percentdone As Integer = If(m_lTotalFileSize = 0, 100, Math.Round(lCurrentFileSize / m_lTotalFileSize * 100))
             ProgressBar1.Value = percentdone
-            ' The parameter has the same name as the field and hides it, so this handler reads the
-            ' byte count passed in and never updates the field.
-            If m_lCurrentFileSize = m_lTotalFileSize Then
+            If lCurrentFileSize = m_lTotalFileSize Then
                 'done transferring - mark status
                 lblInstallStatus.Text = "File Copied"
             Else
