@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using Microsoft.Win32;
 using OpenNETCF.ToolHelp;
@@ -16,20 +15,19 @@ namespace StartRemoteControl
         {
             string sErr = "";
             // Host name used when no argument is given.
-            string str2 = "PPP_PEER";
+            string sHostName = "PPP_PEER";
             if (args.Length > 0)
             {
-                str2 = args[0];
+                sHostName = args[0];
             }
-            sErr = "";
-            if (!RemoteControlDevice(str2, ref sErr))
+            if (!RemoteControlDevice(sHostName, ref sErr))
             {
                 Console.WriteLine(sErr);
                 ShowUsage();
             }
             else
             {
-                Console.WriteLine("Success Connecting to: '" + str2 + "'");
+                Console.WriteLine("Success Connecting to: '" + sHostName + "'");
             }
         }
 
@@ -41,15 +39,12 @@ namespace StartRemoteControl
         public static bool RemoteControlDevice(string sHostName, ref string sErr)
         {
             ProcessEntry[] processes;
-            bool flag = false;
+            bool bSuccess = false;
             try
             {
                 processes = ProcessEntry.GetProcesses();
                 int index = 0;
-                // The upper bound is inclusive. An empty process list gives -1, so the loop body
-                // never runs.
-                int num3 = processes.Length - 1;
-                while (index <= num3)
+                while (index < processes.Length)
                 {
                     ProcessEntry entry = processes[index];
                     // The name is matched case-insensitively anywhere in the executable name, so
@@ -58,7 +53,7 @@ namespace StartRemoteControl
                     {
                         entry.Kill();
                     }
-                    checked { index++; }
+                    index++;
                 }
                 RegistryKey localMachine = Registry.LocalMachine;
                 RegistryKey subKey = localMachine.OpenSubKey(@"SOFTWARE\CERDISP");
@@ -77,20 +72,19 @@ namespace StartRemoteControl
                 {
                     Registry.SetValue(subKey.ToString(), "HostName", sHostName, RegistryValueKind.String);
                 }
-                string[] textArray1 = new string[] { Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location).ToString(), @"\".Replace(@"\\", @"\") };
                 // The client executable is expected in the same folder as this tool.
-                string fileName = string.Concat(textArray1) + "RemoteDisplay-WM.exe";
+                string fileName = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) + @"\RemoteDisplay-WM.exe";
                 if (!System.IO.File.Exists(fileName))
                 {
                     sErr = "Can't find " + fileName;
-                    // The flag is still false here, so Run prints this error followed by the usage
+                    // The result is still false here, so Run prints this error followed by the usage
                     // line.
-                    return flag;
+                    return bSuccess;
                 }
                 Process.Start(fileName, "");
                 // One second gives the started client time to come up before the keystrokes below
                 // are sent.
-                Thread.Sleep(0x3e8);
+                Thread.Sleep(1000);
                 modSendkeys.SendChar(13);
                 Thread.Sleep(100);
                 modSendkeys.SendChar(37);
@@ -101,17 +95,14 @@ namespace StartRemoteControl
                 Thread.Sleep(100);
                 // Success is reported only after the process start and every keystroke have run
                 // without throwing.
-                flag = true;
+                bSuccess = true;
             }
-            catch (Exception exception1)
+            catch (Exception exception)
             {
                 // Any exception is turned into its message in sErr, and false is returned.
-                ProjectData.SetProjectError(exception1);
-                Exception exception = exception1;
                 sErr = exception.Message;
-                ProjectData.ClearProjectError();
             }
-            return flag;
+            return bSuccess;
         }
     }
 }
