@@ -90,7 +90,7 @@ Public Class frmRemoteRun
     End Sub
 
     Private Sub frmRemoteRun_Load(ByVal sender As System.Object,
-                                      ByVal e As System.EventArgs) Handles MyBase.Load
+                                  ByVal e As System.EventArgs) Handles MyBase.Load
         txtLocalDirectory.Text = AppDomain.CurrentDomain.BaseDirectory & "StartRemoteControl\"
         txtRemoteDirectory.Text = "\Temp\"
         txtRemoteFileToRun.Text = "\Temp\StartRemoteControl.exe"

@@ -77,8 +77,8 @@ namespace StartRemoteControl
                 if (!System.IO.File.Exists(fileName))
                 {
                     sErr = "Can't find " + fileName;
-                    // The result is still false here, so Run prints this error followed by the usage
-                    // line.
+                    // The result is still false here, so Run prints this error followed by the
+                    // usage line.
                     return bSuccess;
                 }
                 Process.Start(fileName, "");
